@@ -39,12 +39,12 @@ namespace KiwiService
             // string, so nothing thrown here reaches the COM caller.
             try
             {
-                
-                RemediationService RemediationService = new RemediationService(endpointAddress, clientCertificateFilePath, clientCertificatePassword);
-
-                // Cleared before the call so that, if the call throws, LastXmlSent is empty rather
-                // than the XML from an earlier call.
+                // Cleared before the service is created and called so that, if either throws (a
+                // wrong certificate password, say), LastXmlSent is empty rather than the XML from
+                // an earlier call.
                 LastXmlSent = "";
+
+                RemediationService RemediationService = new RemediationService(endpointAddress, clientCertificateFilePath, clientCertificatePassword);
 
                 ElnServiceResult lResult = RemediationService.CommitElectronicLoadoutNote(CommitLORequest, productionUsage);
                 // The sent XML is kept even when the service reports errors, so the caller can
@@ -78,11 +78,10 @@ namespace KiwiService
             try
             {
 
+                LastXmlSent = "";
 
                 RemediationService RemediationService = new RemediationService(endpointAddress, clientCertificateFilePath, clientCertificatePassword);
 
-
-                LastXmlSent = "";
                 ElnServiceResult lResult = RemediationService.ValidateElectronicLoadoutNote(ValidateLORequest, productionUsage);
 
                 LastXmlSent = lResult.SerializedObjectThatWasSentToZespri ?? "";
