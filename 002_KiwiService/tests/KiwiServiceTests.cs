@@ -9,7 +9,7 @@ namespace KiwiService.Tests
     {
         public const string Endpoint = "http://127.0.0.1:8742/remediation/";
         private readonly HttpListener listener = RemediationServiceStub.Program.Start(Endpoint);
-        public void Dispose() { listener.Close(); }
+        public void Dispose() { listener.Stop(); }
     }
 
     public class KiwiServiceTests : IClassFixture<StubHost>
