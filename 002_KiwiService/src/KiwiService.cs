@@ -39,9 +39,9 @@ namespace KiwiService
             // string, so nothing thrown here reaches the COM caller.
             try
             {
-                // Cleared before the service is created and called so that, if either throws (a
-                // wrong certificate password, say), LastXmlSent is empty rather than the XML from
-                // an earlier call.
+                
+                // Cleared before the call so that, if the call throws, LastXmlSent is empty rather
+                // than the XML from an earlier call.
                 LastXmlSent = "";
 
                 RemediationService RemediationService = new RemediationService(endpointAddress, clientCertificateFilePath, clientCertificatePassword);
