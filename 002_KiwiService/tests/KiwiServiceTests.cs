@@ -55,7 +55,7 @@ namespace KiwiService.Tests
         }
 
         [Fact]
-        public void ValidateLoadoutAnswersTrueOrTheServicesErrors()
+        public void ValidateLoadoutAnswersTrueOrTheServicesErrorsOrAnErrorWithNothingSent()
         {
             kiwi.SetValidateAttribute("LoadoutNumber", "LO-11");
             Assert.Equal("ERROR|At least one batch is required" + Environment.NewLine, kiwi.ValidateLoadout(StubHost.Endpoint, Certificate, Password, false));
@@ -63,6 +63,8 @@ namespace KiwiService.Tests
             kiwi.AddBatch(0, "B-11");
             Assert.Equal("TRUE|LO-11", kiwi.ValidateLoadout(StubHost.Endpoint, Certificate, Password, false));
             Assert.Contains("<string>B-11</string>", kiwi.LastXmlSent);
+            Assert.StartsWith("ERROR|", kiwi.ValidateLoadout(StubHost.Endpoint, Certificate, "wrong", false));
+            Assert.Equal("", kiwi.LastXmlSent);
         }
 
         [Fact]
