@@ -6,7 +6,7 @@
 Module Program
     Sub Main(ByVal args As String())
         Dim endpoint = If(args.Length > 0, args(0), "http://127.0.0.1:8732/remediation/")
-        Dim certificatePath = If(args.Length > 1, args(1), "002_KiwiService/tests/test.pfx")
+        Dim certificatePath = If(args.Length > 1, args(1), "KiwiService/tests/test.pfx")
         Dim certificatePassword = If(args.Length > 2, args(2), "kiwi-test")
 
         Dim kiwi = CreateObject("KiwiService.KiwiService")
