@@ -90,9 +90,9 @@ Public Class BT9CommunicatorStub
         Return text
     End Function
 
-    Private Shared Function Reading(ByVal item As String, ByVal l As PalletLocationArguments) As String
+    Private Shared Function Reading(ByVal item As String, ByVal location As PalletLocationArguments) As String
         Return String.Format(CultureInfo.InvariantCulture, "{0} room {1} row {2} position {3} level {4} at {5} cooledTE {6} inStoreTE {7}",
-                             item, l.RoomCode, l.RowCode, l.Position, l.Level, Stamp(l.LocationDateTime), l.CooledTE, l.InStoreTE)
+                             item, location.RoomCode, location.RowCode, location.Position, location.Level, Stamp(location.LocationDateTime), location.CooledTE, location.InStoreTE)
     End Function
 
     Public Function CreateAndStartShipment(ByVal credentials As SenderCredentials, ByVal pallet As String, ByVal hiTag As String, ByVal varietyCode As String, ByVal setDateTime As Date) As String Implements IBT9CommunicatorService.CreateAndStartShipment
